@@ -197,7 +197,7 @@ Public Class PsButton
             BtnDropDown.Visible = False
             Me.Invalidate()
 
-        ElseIf _DropDown = DropDownEnum.DropDown Then
+        ElseIf _DropDown = DropDownEnum.DropDown OrElse _DropDown = DropDownEnum.DropDownMouseOver Then
             BtnDropDown.Visible = True
             ' Gives the arrow button's width back from the primary button when the arrow is shown.
             Me.BtnPrimary.Width -= Me.BtnDropDown.Width

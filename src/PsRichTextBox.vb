@@ -185,6 +185,9 @@ Public Class PsRichTextBox
     ''' panel's 2-pixel padding above and below the text.
     ''' </summary>
     Private Sub SetControlSize()
+        ' Layout waits until height and padding are both set, so a docked multiline box keeps its
+        ' height meanwhile instead of shrinking or growing with each step.
+        Me.SuspendLayout()
         If Not _Label Then
             LblDisplay.Height = 0
             ' Without the caption only the 4 pixels of panel padding remain, so 18 + 4 = 22.
@@ -196,6 +199,7 @@ Public Class PsRichTextBox
             Me.Padding = New Padding(0, LblDisplay.Height + 3, 0, 0)
             LblDisplay.Location = New Point(0, 0)
         End If
+        Me.ResumeLayout()
     End Sub
 
     Private Sub TxtDisplay_BackColorChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TxtDisplay.BackColorChanged
@@ -487,6 +491,7 @@ Public Class PsRichTextBox
         End Get
         Set(ByVal value As Boolean)
             TxtDisplay.ReadOnly = value
+            SetReadOnlyText()
         End Set
     End Property
 

@@ -121,6 +121,8 @@ Partial Public Class ValbeTra
     ''' top padding of 17 + 3 = 20. Without the label the height is 18 + 4 = 22.
     ''' </summary>
     Private Sub SetControlSize()
+        ' Layout waits until height and padding are both set, so a multiline box keeps its height.
+        Me.SuspendLayout()
         If _Label = False Then
             'Height with some dimension hack
             LblDisplay.Height = 0
@@ -131,6 +133,7 @@ Partial Public Class ValbeTra
             Padding = New Padding(0, LblDisplay.Height + 3, 0, 0)
             LblDisplay.Location = New Point(0, 0)
         End If
+        Me.ResumeLayout()
     End Sub
 
     Public Property DisplayBorder As System.Windows.Forms.Padding
