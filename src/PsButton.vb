@@ -156,14 +156,15 @@ Public Class PsButton
             Return _Clickable
         End Get
         Set(ByVal Val As Boolean)
+            If _Clickable = Val Then Exit Property
             _Clickable = Val
             SetClickable()
         End Set
     End Property
     Public Sub SetClickable()
         If _Clickable = False Then
-            ' Only the disabling branch saves the colour. The enabling branch restores whatever
-            ' was saved at the last disable, or Color.Empty if the button was never disabled.
+            ' Only the disabling branch saves the colour, and the enabling branch restores it. The
+            ' Clickable setter calls this only when the value changes, so the two alternate.
             _ForeColor = Me.ForeColor
             Me.BtnPrimary.ForeColor = Color.DarkGray
         Else
@@ -286,9 +287,9 @@ Public Class PsButton
             Return DropDownStrip
         End Get
         Set(ByVal value As ToolStripMenuItem)
-            ' Items that are not visible are ignored without notice. A value of Nothing throws
-            ' here.
-            If value.Visible = True Then
+            ' Items hidden with Visible = False are ignored without notice; Available reads that
+            ' setting whether or not the item is shown now. A value of Nothing throws here.
+            If value.Available = True Then
                 DropDownStrip = value
             End If
         End Set
@@ -359,8 +360,8 @@ Public Class PsButton
         RaiseEvent Paint(sender, e)
 
         If BtnPrimary.Focused = True Then
-            Dim rc As Rectangle = e.ClipRectangle
-            ' Draws the focus rectangle 4 pixels inside the area being repainted.
+            Dim rc As Rectangle = BtnPrimary.ClientRectangle
+            ' Draws the focus rectangle 4 pixels inside the button, whatever part is repainted.
             rc.Inflate(-4, -4)
             ControlPaint.DrawFocusRectangle( _
              e.Graphics, rc, Color.Black, Color.Black)
@@ -387,9 +388,11 @@ Public Class PsButton
 
         RaiseEvent MouseLeave(sender, e)
         If _DropDown = DropDownEnum.PrimaryMouseOver Then
-            ' The menu closes as soon as the pointer leaves the primary button, including when it
-            ' moves onto the menu.
-            Me.DropDownMenu.Hide()
+            ' The menu closes as the pointer leaves the primary button, unless it moves onto the
+            ' menu or the 1-pixel gap above it.
+            Dim rc As Rectangle = Me.DropDownMenu.Bounds
+            rc.Inflate(0, 1)
+            If Not rc.Contains(MousePosition) Then Me.DropDownMenu.Hide()
         End If
     End Sub
 #End Region
@@ -407,7 +410,7 @@ Public Class PsButton
 
     Private Sub BtnDropDown_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles BtnDropDown.Paint
         If BtnDropDown.Focused = True Then
-            Dim rc As Rectangle = e.ClipRectangle
+            Dim rc As Rectangle = BtnDropDown.ClientRectangle
             rc.Inflate(-4, -4)
             ControlPaint.DrawFocusRectangle( _
              e.Graphics, rc, Color.Black, Color.Black)

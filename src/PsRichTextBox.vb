@@ -705,8 +705,11 @@ Public Class PsRichTextBox
 
         If _EnterKey Then
             If e.KeyCode = Keys.Enter Then
-                ' Moves focus to the next control by simulating Tab.
-                SendKeys.SendWait("{TAB}")
+                ' Moves focus to the next control by simulating Tab. The Enter is suppressed, and
+                ' Send queues the Tab without running messages first, so the Enter's character is
+                ' dropped before it can add a line.
+                e.SuppressKeyPress = True
+                SendKeys.Send("{TAB}")
             End If
         End If
 
@@ -928,15 +931,20 @@ Public Class PsRichTextBox
         ' Subscribers are notified before the image is inserted.
         RaiseEvent DragDrop(sender, e)
 
-        If _ImageDragDrop Then
-            ' Only the first dropped path is used. Image.FromFile throws when the file cannot be
-            ' read as an image.
-            Dim Image As Image = Image.FromFile(CType(e.Data.GetData(DataFormats.FileDrop), Array).GetValue(0).ToString)
-            ' The image goes through the clipboard, so the user's clipboard content is replaced.
-            ' Paste then inserts the image at the current selection.
-            Clipboard.SetImage(Image)
+        ' Only dropped files are read, and only the first dropped path is used.
+        If _ImageDragDrop AndAlso e.Data.GetDataPresent(DataFormats.FileDrop) Then
+            Try
+                Using Image As Image = Image.FromFile(CType(e.Data.GetData(DataFormats.FileDrop), Array).GetValue(0).ToString)
+                    ' A copy of the image goes through the clipboard, so the user's clipboard
+                    ' content is replaced and the file is released at once. Paste then inserts the
+                    ' image at the current selection.
+                    Clipboard.SetImage(New Bitmap(Image))
 
-            TxtDisplay.Paste()
+                    TxtDisplay.Paste()
+                End Using
+            Catch ex As OutOfMemoryException
+                ' Image.FromFile throws this for a file that is not an image, which inserts nothing.
+            End Try
         End If
     End Sub
 

@@ -546,13 +546,16 @@ Partial Public Class ValbeTra
             Next
 
             ' CheckCombo rejects any non-empty text that no entry matched. It shows a message,
-            ' clears the text and returns focus here. Empty text is always accepted.
+            ' clears the text and returns focus here, once focus has finished moving: Leave must
+            ' neither set focus nor open a window. Empty text is always accepted.
             If _CheckCombo = True Then
                 If MsgWrong = False Then
                     If TxtDisplay.Text <> "" Then
-                        MessageBox.Show("Wrong " & strTemp, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        TxtDisplay.Text = ""
-                        Me.Focus()
+                        Me.BeginInvoke(New MethodInvoker(Sub()
+                            MessageBox.Show("Wrong " & strTemp, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            TxtDisplay.Text = ""
+                            Me.Focus()
+                        End Sub))
                     End If
                 End If
             End If
@@ -570,9 +573,11 @@ Partial Public Class ValbeTra
             If _CheckCombo = True Then
                 If MsgWrong = False Then
                     If TxtDisplay.Text <> "" Then
-                        MessageBox.Show("Wrong " & strTemp, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                        TxtDisplay.Text = ""
-                        Me.Focus()
+                        Me.BeginInvoke(New MethodInvoker(Sub()
+                            MessageBox.Show("Wrong " & strTemp, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            TxtDisplay.Text = ""
+                            Me.Focus()
+                        End Sub))
                     End If
                 End If
             End If
@@ -597,9 +602,12 @@ Partial Public Class ValbeTra
         RaiseEvent KeyDown(sender, e)
         If _EnterKey = True Then
             If e.KeyCode = Keys.Enter Then
-                ' Enter is turned into Tab, moving focus to the next control. Outside KeyDown
-                ' handlers still see the Enter key first.
-                SendKeys.SendWait("{TAB}")
+                ' Enter is turned into Tab, moving focus to the next control. The Enter is
+                ' suppressed, and Send queues the Tab without running messages first, so the
+                ' Enter's character is dropped before it can add a line. Outside KeyDown handlers
+                ' still see the Enter key first.
+                e.SuppressKeyPress = True
+                SendKeys.Send("{TAB}")
             End If
         End If
     End Sub
@@ -613,8 +621,10 @@ Partial Public Class ValbeTra
     <System.ComponentModel.Browsable(True)>
     Public Shadows Event KeyPress(ByVal sender As System.Object, ByVal e As System.EventArgs)
     ''' <summary>
-    ''' Setting KeyChar to Chr(0) drops the typed character. Backspace (8) and Enter (13) always
-    ''' pass. Only ASCII letters count as letters, so accented letters are refused.
+    ''' Setting KeyChar to Chr(0) drops the typed character. Backspace (8), Enter (13) and the
+    ''' Ctrl+A, Ctrl+C, Ctrl+V and Ctrl+X characters (1, 3, 22, 24) always pass, so the text box
+    ''' still selects, copies, pastes and cuts. Only ASCII letters count as letters, so accented
+    ''' letters are refused.
     ''' </summary>
     Private Sub TxtDisplay_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtDisplay.KeyPress
         RaiseEvent KeyPress(sender, e)
@@ -625,6 +635,7 @@ Partial Public Class ValbeTra
             Select Case NKeyAscii
                 Case 8
                 Case 13
+                Case 1, 3, 22, 24
                 ' A minus is refused once the text already contains one, wherever it is.
                 Case 45
                     'Only allow one –
@@ -651,6 +662,7 @@ Partial Public Class ValbeTra
             Select Case NKeyAscii
                 Case 8
                 Case 13
+                Case 1, 3, 22, 24
                 Case 65 To 90
                 Case 97 To 122
                 Case Else
@@ -664,6 +676,7 @@ Partial Public Class ValbeTra
             Select Case NKeyAscii
                 Case 8
                 Case 13
+                Case 1, 3, 22, 24
                 Case 48 To 57
                 Case 65 To 90
                 Case 97 To 122

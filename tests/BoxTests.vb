@@ -126,7 +126,10 @@ Public Class BoxTests
         Using Host(Box, New TextBox())
             Dim Text = Part(Box, "TxtDisplay")
             Text.Focus()
-            Raise(Text, "OnKeyDown", New KeyEventArgs(Keys.Enter))
+            Dim Enter As New KeyEventArgs(Keys.Enter)
+            Raise(Text, "OnKeyDown", Enter)
+            ' The Enter adds no line of its own.
+            Assert.True(Enter.SuppressKeyPress)
         End Using
     End Sub
 

@@ -19,9 +19,12 @@ Public Class PsButtonTests
         Dim Clicks = 0
         AddHandler Button.Click, Sub() Clicks += 1
         Using Host(Button)
+            Button.Clickable = True
+            Assert.Equal(Color.Red, Button.ForeColor)
             Button.BtnPrimary.PerformClick()
             Button.BtnStripe.PerformClick()
             Assert.Equal(2, Clicks)
+            Button.Clickable = False
             Button.Clickable = False
             Button.BtnPrimary.PerformClick()
             Assert.Equal(2, Clicks)
@@ -98,6 +101,11 @@ Public Class PsButtonTests
             Button.DropDown = PsButton.DropDownEnum.PrimaryMouseOver
             Raise(Button.BtnPrimary, "OnMouseHover", EventArgs.Empty)
             Assert.True(Menu.Visible)
+            ' Leaving the button down onto the menu keeps it open; leaving elsewhere closes it.
+            Cursor.Position = New Point(Menu.Left + 2, Menu.Top)
+            Raise(Button.BtnPrimary, "OnMouseLeave", EventArgs.Empty)
+            Assert.True(Menu.Visible)
+            Cursor.Position = New Point(Menu.Right + 40, Menu.Top)
             Raise(Button.BtnPrimary, "OnMouseLeave", EventArgs.Empty)
             Assert.False(Menu.Visible)
             Assert.False(Opens(PsButton.DropDownEnum.None, Button.BtnPrimary, "OnClick"))
@@ -128,10 +136,12 @@ Public Class PsButtonTests
             Button.BtnPrimary.PerformClick()
             Assert.True(Own.Visible)
             Own.Close()
-            Button.ToolStripMenuItem = New ToolStripMenuItem("Unshown")
+            Button.ToolStripMenuItem = New ToolStripMenuItem("Hidden") With {.Visible = False}
             Assert.Equal("Hello", Button.ToolStripMenuItem.Text)
             Button.ToolStripMenuItem = Shown
             Assert.Same(Shown, Button.ToolStripMenuItem)
+            Button.ToolStripMenuItem = New ToolStripMenuItem("Unshown")
+            Assert.Equal("Unshown", Button.ToolStripMenuItem.Text)
         End Using
     End Sub
 

@@ -47,7 +47,15 @@ Public Class PsRichTextBoxTests
             Box.ImageDragDrop = True
             Raise(Box.TxtDisplay, "OnDragDrop", Drop)
             Assert.True(Clipboard.ContainsImage())
-            Assert.Equal(2, Dropped)
+            ' Dropped text and a file that is no image insert nothing.
+            Clipboard.Clear()
+            Dim Words = IO.Path.Combine(IO.Path.GetTempPath(), "NorraRa-drop.txt")
+            IO.File.WriteAllText(Words, "words")
+            For Each Dragged In {New DataObject(DataFormats.Text, "words"), New DataObject(DataFormats.FileDrop, {Words})}
+                Raise(Box.TxtDisplay, "OnDragDrop", New DragEventArgs(Dragged, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+            Next
+            Assert.False(Clipboard.ContainsImage())
+            Assert.Equal(4, Dropped)
         End Using
     End Sub
 

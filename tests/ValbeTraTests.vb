@@ -10,12 +10,17 @@ Public Class ValbeTraTests
     End Function
 
     ''' <summary>
-    ''' Types the text into the box, leaves it, and gives back the text and any message shown.
+    ''' Types the text into the box, leaves it, and gives back the text and any message shown. A
+    ''' refused text also brings focus back to the box.
     ''' </summary>
     Private Shared Function Leaving(Box As ValbeTra, Text As String) As String()
         Box.TxtDisplay.Focus()
         Box.Text = Text
-        Dim Message = MessageDuring(Sub() Box.Parent.Controls(1).Focus())
+        Dim Message = MessageDuring(Sub()
+                                        Box.Parent.Controls(1).Focus()
+                                        Application.DoEvents()
+                                    End Sub)
+        Assert.Equal(Message IsNot Nothing, Box.TxtDisplay.Focused)
         Return {Box.Text, Message}
     End Function
 
