@@ -80,7 +80,7 @@ Public Class PsRichTextBox
     End Enum
 #End Region
 
-#Region "Enumeration.ColorStyleEnum"
+#Region "Enumeration.DisplayColorStyleEnum"
     ''' <summary>
     ''' Full colours the text background inside a white 2-pixel frame, and FullFill colours both
     ''' with no frame. Border colours only the frame, and UnderLine colours a bottom strip.
@@ -94,7 +94,7 @@ Public Class PsRichTextBox
     End Enum
 #End Region
 
-#Region "Enumeration.ColorStyleEnum"
+#Region "Enumeration.FocusColorStyleEnum"
     ''' <summary>
     ''' Same meanings as DisplayColorStyleEnum, applied only while the box has focus.
     ''' </summary>
@@ -175,7 +175,7 @@ Public Class PsRichTextBox
     End Sub
 
 
-    Private Sub ValbeTra_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
+    Private Sub PsRichTextBox_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged
         SetControlSize()
     End Sub
 
@@ -519,7 +519,7 @@ Public Class PsRichTextBox
             SetDisplayColorStyle()
             ' Calls the size handler directly so the height is recomputed after the line mode
             ' changes.
-            ValbeTra_SizeChanged(Me, Nothing) ' change control height
+            PsRichTextBox_SizeChanged(Me, Nothing) ' change control height
         End Set
     End Property
 
@@ -548,8 +548,8 @@ Public Class PsRichTextBox
     ''' <summary>
     ''' The argument is assigned as RTF markup itself; no file is read.
     ''' </summary>
-    Sub Rtf(ByVal Path As String)
-        TxtDisplay.Rtf = Path
+    Sub Rtf(ByVal Markup As String)
+        TxtDisplay.Rtf = Markup
     End Sub
 
 #End Region
@@ -976,7 +976,7 @@ Public Class PsRichTextBox
         End If
     End Sub
 
-    Private Sub TxtDisplayt_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TxtDisplay.MouseDoubleClick
+    Private Sub TxtDisplay_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TxtDisplay.MouseDoubleClick
         If ReadOnlyText Then
             HideCaret(TxtDisplay.Handle)
         End If
