@@ -689,10 +689,10 @@ Public Class PsRichTextBox
         RaiseEvent TextChanged(sender, e)
         ' The hint shows only while the box is empty. Once text is entered, the caption above
         ' takes over the hint's wording.
-        If Val(TxtDisplay.TextLength) > 0 Then
+        If TxtDisplay.TextLength > 0 Then
             LblHint.Visible = False
             LblDisplay.Text = LblHint.Text
-        ElseIf Val(TxtDisplay.TextLength) = 0 Then
+        ElseIf TxtDisplay.TextLength = 0 Then
             LblHint.Visible = True
             LblDisplay.Text = ""
         End If

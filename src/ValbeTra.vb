@@ -499,13 +499,13 @@ Partial Public Class ValbeTra
         ' the hint and caption are updated.
         RaiseEvent TextChanged(sender, e)
 
-        If Val(TxtDisplay.TextLength) > 0 Then
+        If TxtDisplay.TextLength > 0 Then
             LblHint.Visible = False
             ' The caption copies the hint with "(Select)" removed. For example, hint "City
             ' (Select)" gives caption "City ". With empty text the caption is blanked and the hint
             ' shows again.
             LblDisplay.Text = Replace(LblHint.Text, "(Select)", "")
-        ElseIf Val(TxtDisplay.TextLength) = 0 Then
+        ElseIf TxtDisplay.TextLength = 0 Then
             LblHint.Visible = True
             LblDisplay.Text = ""
         End If
