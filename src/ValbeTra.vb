@@ -517,27 +517,27 @@ Partial Public Class ValbeTra
         ' Outside handlers get Leave before the autocomplete check, so they see the text as typed,
         ' not as corrected.
         RaiseEvent Leave(sender, e)
-        Dim MsgWrong As Boolean = False
+        Dim Matched As Boolean = False
         ' Read the caption before any text changes. Clearing the text below also clears LblDisplay
         ' through TextChanged, and the message needs the caption.
-        Dim strTemp As String = LblDisplay.Text
-        Dim SuggestMode As String
-        Dim SuggestAppendMode As String
-        Dim SuggestX As String
+        Dim Caption As String = LblDisplay.Text
+        Dim SuggestEntry As String
+        Dim SuggestAppendEntry As String
+        Dim EntryStart As String
 
         ' In Suggest mode, each entry's first N characters are compared, without regard to case,
         ' with the N typed characters. The first entry that matches replaces the text. For
         ' example, typing "ban" against an entry "Banana" turns the text into "Banana".
         If TxtDisplay.AutoCompleteMode = Windows.Forms.AutoCompleteMode.Suggest Then
-            For Each SuggestMode In TxtDisplay.AutoCompleteCustomSource
-                SuggestX = Mid(SuggestMode, 1, TxtDisplay.Text.Length)
+            For Each SuggestEntry In TxtDisplay.AutoCompleteCustomSource
+                EntryStart = Mid(SuggestEntry, 1, TxtDisplay.Text.Length)
                 ' With empty text, Mid returns "", so the loop stops at once and no entry is
                 ' chosen. An empty entry also ends the search, even when entries after it would
                 ' match.
-                If SuggestX <> "" Then
-                    If UCase(SuggestX) = UCase(TxtDisplay.Text) Then
-                        TxtDisplay.Text = SuggestMode
-                        MsgWrong = True
+                If EntryStart <> "" Then
+                    If UCase(EntryStart) = UCase(TxtDisplay.Text) Then
+                        TxtDisplay.Text = SuggestEntry
+                        Matched = True
                         Exit For
                     End If
                 Else
@@ -549,10 +549,10 @@ Partial Public Class ValbeTra
             ' clears the text and returns focus here, once focus has finished moving: Leave must
             ' neither set focus nor open a window. Empty text is always accepted.
             If _CheckCombo = True Then
-                If MsgWrong = False Then
+                If Matched = False Then
                     If TxtDisplay.Text <> "" Then
                         Me.BeginInvoke(New MethodInvoker(Sub()
-                            MessageBox.Show("Wrong " & strTemp, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            MessageBox.Show("Wrong " & Caption, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             TxtDisplay.Text = ""
                             Me.Focus()
                         End Sub))
@@ -562,19 +562,19 @@ Partial Public Class ValbeTra
         ElseIf TxtDisplay.AutoCompleteMode = Windows.Forms.AutoCompleteMode.SuggestAppend Then
             ' In SuggestAppend mode, only a whole-entry match counts. A match only replaces the
             ' text with the entry's own casing.
-            For Each SuggestAppendMode In TxtDisplay.AutoCompleteCustomSource
-                If UCase(SuggestAppendMode) = UCase(TxtDisplay.Text) Then
-                    TxtDisplay.Text = SuggestAppendMode
-                    MsgWrong = True
+            For Each SuggestAppendEntry In TxtDisplay.AutoCompleteCustomSource
+                If UCase(SuggestAppendEntry) = UCase(TxtDisplay.Text) Then
+                    TxtDisplay.Text = SuggestAppendEntry
+                    Matched = True
                     Exit For
                 End If
             Next
 
             If _CheckCombo = True Then
-                If MsgWrong = False Then
+                If Matched = False Then
                     If TxtDisplay.Text <> "" Then
                         Me.BeginInvoke(New MethodInvoker(Sub()
-                            MessageBox.Show("Wrong " & strTemp, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                            MessageBox.Show("Wrong " & Caption, "TorroDex", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                             TxtDisplay.Text = ""
                             Me.Focus()
                         End Sub))
