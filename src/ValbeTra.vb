@@ -631,8 +631,7 @@ Partial Public Class ValbeTra
         If DisplayData = DisplayDataEnum.None Then Exit Sub
 
         If DisplayData = DisplayDataEnum.Numeric Then
-            Dim NKeyAscii As Integer = Asc(e.KeyChar)
-            Select Case NKeyAscii
+            Select Case Asc(e.KeyChar)
                 Case 8
                 Case 13
                 Case 1, 3, 22, 24
@@ -658,8 +657,7 @@ Partial Public Class ValbeTra
             End Select
 
         ElseIf DisplayData = DisplayDataEnum.Alphabets Then
-            Dim NKeyAscii As Integer = Asc(e.KeyChar)
-            Select Case NKeyAscii
+            Select Case Asc(e.KeyChar)
                 Case 8
                 Case 13
                 Case 1, 3, 22, 24
@@ -672,8 +670,7 @@ Partial Public Class ValbeTra
             End Select
 
         ElseIf DisplayData = DisplayDataEnum.AlphaNumeric Then
-            Dim NKeyAscii As Integer = Asc(e.KeyChar)
-            Select Case NKeyAscii
+            Select Case Asc(e.KeyChar)
                 Case 8
                 Case 13
                 Case 1, 3, 22, 24
